@@ -29,6 +29,7 @@ Public Class WOLService
     Protected Overrides Sub OnStart(ByVal args() As String)
 
         mRoot = AppDomain.CurrentDomain.BaseDirectory
+        If Not mRoot.EndsWith(Path.DirectorySeparatorChar.ToString()) Then mRoot &= Path.DirectorySeparatorChar
 
 
         mPort = "8080"
