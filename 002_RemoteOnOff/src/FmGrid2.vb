@@ -250,7 +250,9 @@ Public Class FmGrid2
         Dim i As Integer
         With Me.DGV1
             .ReadOnly = False
-            .AllowUserToAddRows = True
+            ' The new-row line is turned on once the file is read: a grid that has it while its first
+            ' rows are bound adds blank rows under Mono.
+            .AllowUserToAddRows = False
             .AllowUserToDeleteRows = True
             .RowHeadersVisible = False
             .ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
@@ -268,6 +270,7 @@ Public Class FmGrid2
                 MsgBox("XMLファイルを読めません", MsgBoxStyle.Critical, "")
             End Try
         End If
+        DGV1.AllowUserToAddRows = True
 
         For i = 0 To DGV1.Rows.Count - 1
             DGV1.Item("OptComboBox", i).Value = DGV1.Item("colSDopt", i).Value
@@ -312,7 +315,11 @@ Public Class FmGrid2
         For Each Row In DGV1.SelectedRows
             ' The new-row placeholder cannot be removed, so it is skipped even when selected.
             If Row.Index = DGV1.Rows.Count - 1 Then Continue For
-            DGV1.Rows.Remove(Row)
+            ' The bound DataRowView is deleted, which takes the grid row with it: under Mono
+            ' Rows.Remove takes the grid row alone and leaves the data row in Ds2, and a current
+            ' cell in a row being deleted moves into rows that are no longer bound.
+            DGV1.CurrentCell = Nothing
+            Row.DataBoundItem.Delete()
         Next
     End Sub
     Private Sub OnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPOn.Click
@@ -426,9 +433,10 @@ Public Class FmGrid2
                 ' Each line must give one field fewer than the grid has columns: 9 of 10. A copied
                 ' row holds only the visible cells, and the hidden colSDopt is skipped, so the
                 ' ninth field is the combo text. It lands in Cells(8), which is colSDopt, and
-                ' CellValueChanged then copies it back into the combo. A bad line returns here,
-                ' and the lines before it stay pasted.
-                If mCtxC.Length <> (DGV1.ColumnCount - 1) Then Return mEnumPasteResult.ErrCantFill
+                ' CellValueChanged then copies it back into the combo. Under Mono a copied row holds
+                ' every cell, colSDopt too, so 10 fields fill the columns one to one. A bad line
+                ' returns here, and the lines before it stay pasted.
+                If mCtxC.Length <> (DGV1.ColumnCount - 1) AndAlso mCtxC.Length <> DGV1.ColumnCount Then Return mEnumPasteResult.ErrCantFill
                 '----追加------------------------------------
                 Select Case PasteMode
                     Case mEnumPasteMode.paste
