@@ -11,14 +11,18 @@ Imports Xunit
 Public Class WindowTests
     Implements IDisposable
 
+    Private ReadOnly Folder As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "RemoteOnOff" & Guid.NewGuid().ToString("N"))).FullName
+
     Public Sub New()
-        Environment.CurrentDirectory = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "RemoteOnOff" & Guid.NewGuid().ToString("N"))).FullName
+        Environment.CurrentDirectory = Folder
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each Open As Form In Application.OpenForms.Cast(Of Form).ToArray()
             Open.Dispose()
         Next
+        Environment.CurrentDirectory = Path.GetTempPath()
+        Directory.Delete(Folder, True)
     End Sub
 
     ''' <summary>

@@ -65,6 +65,7 @@ Public Class WOLServiceTests
         Dim LogText As String = File.ReadAllText(Path.Combine(Folder, "Log", Format(Now, "yyyyMM") & ".txt"))
         Assert.Contains("Save Ini.xml Port:8080", LogText)
         Assert.Contains("Load Ini.xml Port:" & Service.Port, LogText)
+        Directory.Delete(Folder, True)
     End Sub
 
     <Fact>
