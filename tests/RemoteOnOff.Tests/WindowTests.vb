@@ -185,6 +185,11 @@ Public Class WindowTests
         Finally
             Service.StopService()
         End Try
+        Using Window As FmOnOff = OpenWindow()
+            Window.TbMac.Text = "001122334455"
+            Click(Window.BtOn)
+            Assert.EndsWith("   error" & vbCrLf, Window.TbRes.Text)
+        End Using
 
         WriteIni("WOLservice", "True", "WOLserviceUrl", "http://127.0.0.1:1")
         Using Window As FmOnOff = OpenWindow()
@@ -208,6 +213,12 @@ Public Class WindowTests
             Window.TbWs.Text = "\\no-such-pc.invalid"
             Assert.Equal("", ConsoleOf(Sub() Click(Window.BtOff)))
             Assert.EndsWith("ShutDown Option=Reboot Ping no-such-pc.invalid失敗、ShutDown中止" & vbCrLf & "   WS=\\no-such-pc.invalid User=user PW=****" & vbCrLf, Window.TbRes.Text)
+        End Using
+        WriteIni("PingBeforeShutdown", "False")
+        Using Window As FmOnOff = OpenWindow()
+            Window.TbWs.Text = "\\no-such-pc.invalid"
+            Click(Window.BtOff)
+            Assert.StartsWith("ShutDown Option=ForcedShutDown 接続失敗", Window.TbRes.Text)
         End Using
     End Sub
 
