@@ -32,10 +32,7 @@ Public Class ManagementScope
 End Class
 
 Public Class ObjectQuery
-    Public ReadOnly QueryString As String
-
     Public Sub New(query As String)
-        QueryString = query
     End Sub
 End Class
 
