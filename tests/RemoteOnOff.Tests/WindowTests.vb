@@ -60,6 +60,15 @@ Public Class WindowTests
         Return Window
     End Function
 
+    ''' <summary>
+    ''' What the main window shows of Ini.xml: ping timeout, WOL port and address, service box,
+    ''' ping-before-shutdown box and the checked option button.
+    ''' </summary>
+    Private Shared Function ShownSettings(Window As FmOnOff) As String()
+        Return {Window.LbPingTimeout.Text, Window.TbPort.Text, Window.TbBC.Text, Window.CbService.Checked.ToString, Window.CbPingBeforeShutdown.Checked.ToString,
+                Window.GbShutDown.Controls.OfType(Of RadioButton).Single(Function(Rb) Rb.Checked).Text}
+    End Function
+
     Private Shared Function Grid(Window As FmOnOff) As FmGrid2
         Return DirectCast(GetType(FmOnOff).GetField("mFmGrid", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Window), FmGrid2)
     End Function
@@ -115,19 +124,11 @@ Public Class WindowTests
     <Fact>
     Public Sub R5_StartShowsTheSettingsOfIniXmlOrTheDefaults()
         Using Window As FmOnOff = OpenWindow()
-            Assert.Equal("Time out :100msec", Window.LbPingTimeout.Text)
-            Assert.False(Window.CbService.Checked)
-            Assert.True(Window.CbPingBeforeShutdown.Checked)
-            Assert.True(Window.RbFShutDown.Checked)
+            Assert.Equal({"Time out :100msec", "", "", "False", "True", "ForcedShutDown"}, ShownSettings(Window))
         End Using
         WriteIni("PingTimeout", "5000", "WOLport", "9", "WOLip", "127.0.0.1", "WOLserviceUrl", "http://127.0.0.1:1/", "WOLservice", "True", "PingBeforeShutdown", "False", "ShutDownOption", "Reboot")
         Using Window As FmOnOff = OpenWindow()
-            Assert.Equal("Time out :4000msec", Window.LbPingTimeout.Text)
-            Assert.Equal("9", Window.TbPort.Text)
-            Assert.Equal("127.0.0.1", Window.TbBC.Text)
-            Assert.True(Window.CbService.Checked)
-            Assert.False(Window.CbPingBeforeShutdown.Checked)
-            Assert.True(Window.RbReboot.Checked)
+            Assert.Equal({"Time out :4000msec", "9", "127.0.0.1", "True", "False", "Reboot"}, ShownSettings(Window))
         End Using
     End Sub
 
@@ -268,12 +269,7 @@ Public Class WindowTests
         End Using
         Assert.Equal("500,9,True", Shown)
         Using Window As FmOnOff = OpenWindow()
-            Assert.Equal("Time out :250msec", Window.LbPingTimeout.Text)
-            Assert.Equal("9", Window.TbPort.Text)
-            Assert.Equal("127.0.0.1", Window.TbBC.Text)
-            Assert.True(Window.CbService.Checked)
-            Assert.False(Window.CbPingBeforeShutdown.Checked)
-            Assert.True(Window.RbPowerOff.Checked)
+            Assert.Equal({"Time out :250msec", "9", "127.0.0.1", "True", "False", "PowerOff"}, ShownSettings(Window))
         End Using
     End Sub
 
