@@ -4,7 +4,6 @@
 Public Class ClString
 
     Public Enum instrOption
-        Binary = CompareMethod.Binary
         Text = CompareMethod.Text
     End Enum
 
