@@ -267,7 +267,9 @@ Public Class WOLService
             If Directory.Exists(Dir) = False Then
                 MkDir(Dir)
             End If
-            Dim fileName As String = Dir + "\" + Format(Now, "yyyyMM") + ".txt"
+            ' The full path, because under Mono File.Exists misses a relative path with "\" even with
+            ' MONO_IOMAP=all, and every line would then overwrite the file.
+            Dim fileName As String = Path.GetFullPath(Dir + "\" + Format(Now, "yyyyMM") + ".txt")
             If File.Exists(fileName) = False Then
                 My.Computer.FileSystem.WriteAllText(fileName, Log, False)
             Else

@@ -296,19 +296,27 @@ Public Class FmGrid2
     Private Sub Lpaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lpaste.Click
         Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.Lpaste)
         Clipboard.Clear()
+        ' The combo column does not move with inserted rows either, so it is set again as after a sort.
+        DGV1_Sorted(sender, e)
     End Sub
     Private Sub Upaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Upaste.Click
         Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.Upaste)
         Clipboard.Clear()
+        DGV1_Sorted(sender, e)
     End Sub
     Private Sub delate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles deleate.Click
         RemoveSelectedRows()
     End Sub
     Private Sub add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles add.Click
         Dim Row As DataRow = Ds2.Dt2.NewRow()
+        Dim RowIndex As Integer = DGV1.CurrentCell.RowIndex
+        ' Under Mono the current cell's value is written into the row inserted at its index, so the
+        ' current cell is cleared first, as in RemoveSelectedRows.
+        DGV1.CurrentCell = Nothing
         ' The blank DataRow goes in at the current row's index, so it appears above the current
         ' row.
-        Ds2.Dt2.Rows.InsertAt(Row, DGV1.CurrentCell.RowIndex)
+        Ds2.Dt2.Rows.InsertAt(Row, RowIndex)
+        DGV1_Sorted(sender, e)
     End Sub
     Private Sub RemoveSelectedRows()
         Dim Row As Object

@@ -40,6 +40,8 @@ Public Class FmOnOff
     ''' unreachable or invalid.
     ''' </summary>
     Private Function PingHost(ByVal Target As String, Optional ByVal Timeout As Integer = 100) As Boolean
+        ' Ping.Send throws for an empty target on .NET Framework, but under Mono it pings this machine.
+        If Target = "" Then Return False
         Try
             Dim p As Ping = New Ping
             Dim reply As PingReply = p.Send(Target, Timeout)
@@ -507,12 +509,17 @@ Public Class FmOnOff
             .SDopt = mShutDownOption.ToString
         End With
 
+        ' Under Mono a grid that has its new-row line while its first row is bound adds blank rows, as
+        ' FmGrid2_Load notes, so the line is turned on again once the row is in. Row 1 is then the
+        ' new-row line, which can't be removed, where the Windows grid has an extra row.
+        If cnt1 = 0 Then mFmGrid.DGV1.AllowUserToAddRows = False
         mFmGrid.Ds2.Dt2.Rows.Add(Dt2Row)
+        mFmGrid.DGV1.AllowUserToAddRows = True
         mFmGrid.SetOptionComboBox(cnt1)
 
         mFmGrid.DGV1.CurrentCell = mFmGrid.DGV1.Rows(cnt1).Cells(0)
 
-        If cnt1 = 0 Then mFmGrid.DGV1.Rows.RemoveAt(1)
+        If cnt1 = 0 AndAlso Not mFmGrid.DGV1.Rows(1).IsNewRow Then mFmGrid.DGV1.Rows.RemoveAt(1)
 
     End Sub
 

@@ -149,13 +149,15 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R6_PingShowsOkForThisMachineAndTimeOutForAnUnknownOne()
+    Public Sub R6_PingShowsOkForThisMachineAndTimeOutForAnUnknownOrEmptyOne()
         Using Window As FmOnOff = OpenWindow()
             Window.TbIP.Text = "127.0.0.1"
             Click(Window.BtPing)
             Window.TbIP.Text = "no-such-pc.invalid"
             Click(Window.BtPing)
-            Assert.Equal("Ping 127.0.0.1: OK" & vbCrLf & "Ping no-such-pc.invalid: Time Out" & vbCrLf, Window.TbRes.Text)
+            Window.TbIP.Text = ""
+            Click(Window.BtPing)
+            Assert.Equal("Ping 127.0.0.1: OK" & vbCrLf & "Ping no-such-pc.invalid: Time Out" & vbCrLf & "Ping : Time Out" & vbCrLf, Window.TbRes.Text)
         End Using
     End Sub
 
@@ -214,6 +216,9 @@ Public Class WindowTests
             Window.TbWs.Text = "\\no-such-pc.invalid"
             Assert.Equal("", ConsoleOf(Sub() Click(Window.BtOff)))
             Assert.EndsWith("ShutDown Option=Reboot Ping no-such-pc.invalid失敗、ShutDown中止" & vbCrLf & "   WS=\\no-such-pc.invalid User=user PW=****" & vbCrLf, Window.TbRes.Text)
+            Window.TbWs.Text = ""
+            Assert.Equal("", ConsoleOf(Sub() Click(Window.BtConect)))
+            Assert.EndsWith("ShutDown Option=Test Ping 失敗、ShutDown中止" & vbCrLf & "   WS= User=user PW=****" & vbCrLf, Window.TbRes.Text)
         End Using
         WriteIni("PingBeforeShutdown", "False")
         Using Window As FmOnOff = OpenWindow()
@@ -225,6 +230,15 @@ Public Class WindowTests
 
     <Fact>
     Public Sub R11_AddPutsTheFieldsIntoTheGridAsACheckedRow()
+        Using Window As FmOnOff = OpenWindow()
+            Click(Window.BtDGV)
+            Window.TbWs.Text = "\\127.0.0.3"
+            Window.RbReboot.Checked = True
+            Click(Window.BtAdd)
+            Assert.Equal({"\\127.0.0.3"}, Column(Grid(Window), "colWS"))
+            Assert.Equal({"Reboot"}, Column(Grid(Window), "OptComboBox"))
+            Assert.Equal(1, Grid(Window).Ds2.Dt2.Rows.Count)
+        End Using
         WriteGrid()
         Using Window As FmOnOff = OpenWindow()
             Click(Window.BtDGV)
@@ -309,6 +323,7 @@ Public Class WindowTests
             Click(Table.Upaste)
             Assert.Equal({"memo2", "memo1", "memo2"}, Column(Table, "colTx"))
             Assert.Equal({"LogOff", "Reboot", "LogOff"}, Column(Table, "colSDopt"))
+            Assert.Equal(Column(Table, "colSDopt"), Column(Table, "OptComboBox"))
 
             Table.DGV1.CurrentCell = Table.DGV1(0, 1)
             Click(Table.Cut)
@@ -316,6 +331,7 @@ Public Class WindowTests
             Table.DGV1.CurrentCell = Table.DGV1(0, 0)
             Click(Table.Lpaste)
             Assert.Equal({"memo2", "memo1", "memo2"}, Column(Table, "colTx"))
+            Assert.Equal(Column(Table, "colSDopt"), Column(Table, "OptComboBox"))
 
             Table.DGV1.CurrentCell = Table.DGV1(0, 1)
             Click(Table.copy)
@@ -327,8 +343,10 @@ Public Class WindowTests
             Click(Table.deleate)
             Assert.Equal({"memo1", "memo1"}, Column(Table, "colTx"))
             Table.DGV1.CurrentCell = Table.DGV1(0, 1)
+            Table.DGV1.BeginEdit(True)
             Click(Table.add)
             Assert.Equal({"memo1", "", "memo1"}, Column(Table, "colTx"))
+            Assert.Equal(Column(Table, "colSDopt"), Column(Table, "OptComboBox"))
             Assert.Equal(3, Table.Ds2.Dt2.Select().Length)
         End Using
     End Sub

@@ -45,7 +45,7 @@ Public Class WOLServiceTests
     End Sub
 
     <Fact>
-    Public Sub W1_StartWritesIniInItsFolderWhenMissingAndUsesThePortSetThere()
+    Public Sub W1_StartWritesIniInItsFolderWhenMissingAndUsesThePortAndLogFolderSetThere()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "WOLServiceW1" & Process.GetCurrentProcess().Id)
         Directory.CreateDirectory(Folder)
         File.Copy(Path.Combine(Service.Root, "WOLService.exe"), Path.Combine(Folder, "WOLService.exe"), True)
@@ -56,6 +56,7 @@ Public Class WOLServiceTests
         Assert.Equal(Path.Combine(Folder, "Log"), Written.Mlog)
 
         Service.Port = ServiceUnderTest.WriteIni(Folder)
+        Call New Global.WOLService.clXML().SaveXML(Path.Combine(Folder, "Ini.xml"), New Global.WOLService.clXML.Member(Service.Port.ToString, "Log"))
         Dim Host As Process = StartMonoService(Folder, Service.Port)
         Try
             Assert.Contains("は処理できません", GetText("/x"))
