@@ -73,7 +73,8 @@ Public Class WOLService
         Catch ex As Exception
             Dim Flg As Boolean = SaveLogMonth("Err " & ex.Message, mLogDir)
             OnStop()
-            Exit Sub
+            ' Thrown on, so that a service that can't listen fails to start instead of running idle.
+            Throw
         End Try
 
     End Sub
@@ -99,28 +100,32 @@ Public Class WOLService
                 Dim Request As System.Net.HttpListenerRequest = ListenerConetext.Request
 
                 'Response部分
-                Using Response As System.Net.HttpListenerResponse = ListenerConetext.Response
-                    Dim ResponseString As String
-                    Dim RequestString As String = Replace(Request.RawUrl, "%20", " ")
-                    Dim mFilePath As String = mRoot & Request.RawUrl.Replace("/", "\")
+                ' A request that fails (a locked file, a client gone during the write) ends only itself.
+                Try
+                    Using Response As System.Net.HttpListenerResponse = ListenerConetext.Response
+                        Dim ResponseString As String
+                        Dim RequestString As String = Replace(Request.RawUrl, "%20", " ")
+                        Dim mFilePath As String = mRoot & Request.RawUrl.Replace("/", "\")
 
-                    Dim ResponseBuffer As Byte()
-                    If IsInRoot(mFilePath) AndAlso File.Exists(mFilePath) Then
-                        If Len(RequestString) > 5 AndAlso Left(UCase(RequestString), 5) = "/LIST" Then
-                            ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(WOLrequests(mFilePath))
+                        Dim ResponseBuffer As Byte()
+                        If IsInRoot(mFilePath) AndAlso File.Exists(mFilePath) Then
+                            If Len(RequestString) > 5 AndAlso Left(UCase(RequestString), 5) = "/LIST" Then
+                                ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(WOLrequests(mFilePath))
+                            Else
+                                ResponseBuffer = IO.File.ReadAllBytes(mFilePath)
+                            End If
                         Else
-                            ResponseBuffer = IO.File.ReadAllBytes(mFilePath)
+                            If Len(RequestString) > 4 AndAlso Left(UCase(RequestString), 4) = "/ON " Then
+                                ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(WOLrequest(RequestString))
+                            Else
+                                ResponseString = "<meta charset=utf-8><html>" & "リクエスト:" & RequestString & "<br>" & "は処理できません" & "<br></html>"
+                                ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(ResponseString)
+                            End If
                         End If
-                    Else
-                        If Len(RequestString) > 4 AndAlso Left(UCase(RequestString), 4) = "/ON " Then
-                            ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(WOLrequest(RequestString))
-                        Else
-                            ResponseString = "<meta charset=utf-8><html>" & "リクエスト:" & RequestString & "<br>" & "は処理できません" & "<br></html>"
-                            ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(ResponseString)
-                        End If
-                    End If
-                    Response.OutputStream.Write(ResponseBuffer, 0, ResponseBuffer.Length)
-                End Using
+                        Response.OutputStream.Write(ResponseBuffer, 0, ResponseBuffer.Length)
+                    End Using
+                Catch ex As Exception
+                End Try
             Loop
         Catch
             Return False
@@ -251,9 +256,9 @@ Public Class WOLService
 
             'UdpClientを作成する
             Dim sIPEndP As New System.Net.IPEndPoint(sIPa, sPort)
-            Dim sU As New UdpClient()
-            sU.Send(buf, buf.Length, sIPEndP)
-            sU.Close()
+            Using sU As New UdpClient()
+                sU.Send(buf, buf.Length, sIPEndP)
+            End Using
             Dim Flg As Boolean = SaveLogMonth("On Ok" & strLogOk, mLogDir)
             Return True
         Catch ex As Exception

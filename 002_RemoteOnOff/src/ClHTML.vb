@@ -37,9 +37,12 @@ Public Class Clhtml
 
             myWebResponse = myWebRequest.GetResponse()
 
-            ' The body is always decoded as Shift-JIS, whatever charset the server declares.
-            myStreamReader = New StreamReader(myWebResponse.GetResponseStream(), Encoding.GetEncoding("shift-jis"))
-            Return myStreamReader.ReadToEnd
+            ' The response is closed once read, which frees its connection for the next request.
+            Using myWebResponse
+                ' The body is always decoded as Shift-JIS, whatever charset the server declares.
+                myStreamReader = New StreamReader(myWebResponse.GetResponseStream(), Encoding.GetEncoding("shift-jis"))
+                Return myStreamReader.ReadToEnd
+            End Using
         Catch ex As Exception
             ' Every failure returns the literal text "error" instead of throwing, so callers must
             ' compare against it.

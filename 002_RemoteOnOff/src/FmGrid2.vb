@@ -142,7 +142,9 @@ Public Class FmGrid2
                     DGV1.CurrentCell.ColumnIndex = e.ColumnIndex) Then
                 ' A 2-pixel black frame is drawn 1 pixel inside the current cell's bounds, after
                 ' the cell itself has been painted above.
-                e.Graphics.DrawRectangle(New Pen(Color.Black, 2), CInt(e.CellBounds.X + 1), CInt(e.CellBounds.Y + 1), CInt(e.CellBounds.Width - 3), CInt(e.CellBounds.Height - 3))
+                Using FramePen As New Pen(Color.Black, 2)
+                    e.Graphics.DrawRectangle(FramePen, CInt(e.CellBounds.X + 1), CInt(e.CellBounds.Y + 1), CInt(e.CellBounds.Width - 3), CInt(e.CellBounds.Height - 3))
+                End Using
             End If
         End If
     End Sub
@@ -292,6 +294,8 @@ Public Class FmGrid2
         Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.paste)
         ' Clearing after a paste means the same text cannot be pasted twice.
         Clipboard.Clear()
+        ' A sort set aside during the paste leaves the combos blank, so they are set again.
+        DGV1_Sorted(sender, e)
     End Sub
     Private Sub Lpaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lpaste.Click
         Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.Lpaste)
@@ -310,6 +314,8 @@ Public Class FmGrid2
     Private Sub add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles add.Click
         Dim Row As DataRow = Ds2.Dt2.NewRow()
         Dim RowIndex As Integer = DGV1.CurrentCell.RowIndex
+        ' In a sorted grid the row's index in Dt2 differs from its index in the grid.
+        If Not DGV1.Rows(RowIndex).IsNewRow Then RowIndex = Ds2.Dt2.Rows.IndexOf(DGV1.Rows(RowIndex).DataBoundItem.Row)
         ' Under Mono the current cell's value is written into the row inserted at its index, so the
         ' current cell is cleared first, as in RemoveSelectedRows.
         DGV1.CurrentCell = Nothing
@@ -364,7 +370,7 @@ Public Class FmGrid2
     End Sub
 
     Private Sub DGV1_RowContextMenuStripNeeded(sender As System.Object, e As System.Windows.Forms.DataGridViewRowContextMenuStripNeededEventArgs) Handles DGV1.RowContextMenuStripNeeded
-        If Not DGV1.SelectedRows Is Nothing Then
+        If DGV1.SelectedRows.Count > 0 Then
             Cut.Enabled = True
             copy.Enabled = True
             paste.Enabled = True
@@ -435,6 +441,16 @@ Public Class FmGrid2
         ' CRLF and lone CR are first made LF. The trailing LF is trimmed so that copied text
         ' ending in a newline does not give an empty last line.
         mCtxT = ctx.TrimEnd(vbLf).Split(vbLf)      'クリップボード内容の分割
+        ' Rows go into Dt2 at the grid's row index, which is Dt2's own only while the grid is not
+        ' sorted, so a sort is set aside until the paste is done and the current row found in Dt2.
+        ' The current cell is cleared first, as in add_Click, so that an edit goes into its own row.
+        Dim View As DataView = DirectCast(DirectCast(BindingContext(BindingSource1, "Dt2"), CurrencyManager).List, BindingSource).List
+        Dim Sort As String = View.Sort
+        If Sort <> "" Then
+            If Not DGV1.Rows(RowIndex).IsNewRow Then RowIndex = Ds2.Dt2.Rows.IndexOf(DGV1.Rows(RowIndex).DataBoundItem.Row)
+            DGV1.CurrentCell = Nothing
+            View.Sort = ""
+        End If
         Try
             For Each RowTerm In mCtxT
                 mCtxC = RowTerm.Split(vbTab)
@@ -480,6 +496,8 @@ Public Class FmGrid2
             ' Any exception is reported as a plain paste result, and the rows already filled are
             ' kept.
             PasteMode = mEnumPasteMode.paste
+        Finally
+            If Sort <> "" Then View.Sort = Sort
         End Try
         '-------------------------------------------------------------
         Select Case PasteMode

@@ -12,12 +12,13 @@ Public Class FmIniSet
     Dim mPingTimeout As Integer                             'Ping_Timeout　値(msec)
     Dim mPingBeforeShutdown As Boolean                      'PingCheck後にShutdown
     Dim mDV As New DataView                                 '条件指定のあるdataview
+    Dim mReadFailed As Boolean                              'Ini.xml could not be read, so it is not written
 
     'FormClosing時イベントハンドラ
     Private Sub FmIniSet_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
-        ' Writes every row on each close, including empty rows added by GetValue. The path is
-        ' relative, so the file lands in the current directory.
-        Me.Ds1.WriteXml(mXMLpath)                           '値が更新されている可能性がある
+        ' Writes every row on each close, including empty rows added by GetValue, unless Load could
+        ' not read the file. The path is relative, so the file lands in the current directory.
+        If Not mReadFailed Then Me.Ds1.WriteXml(mXMLpath)   '値が更新されている可能性がある
     End Sub
 
     'Load時イベントハンドラ
@@ -40,8 +41,11 @@ Public Class FmIniSet
                 Me.Ds1.ReadXml(mXMLpath)                        'xml読み込み
 
             Catch ex As Exception
-                ' After a read failure, loading goes on and missing keys are created empty.
+                ' After a read failure the dialog closes, and the file is kept as it is.
                 MsgBox("XMLファイルを読めません", MsgBoxStyle.Critical, "")
+                mReadFailed = True
+                Me.Close()
+                Exit Sub
             End Try
         End If
 
@@ -151,8 +155,8 @@ Public Class FmIniSet
     'Pingタイムアウト
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbPingTimeout.TextChanged
         ' Val reads the leading number and gives 0 for text with none, e.g. "1500ms" -> 1500,
-        ' "abc" -> 0. A number beyond the Integer range makes CInt throw.
-        mPingTimeout = CInt(Val(TbPingTimeout.Text))            'タイムアウト値読み込み
+        ' "abc" -> 0. A number beyond the Integer range is held at the range's end, which CInt takes.
+        mPingTimeout = CInt(Math.Max(Math.Min(Val(TbPingTimeout.Text), Integer.MaxValue), Integer.MinValue)) 'タイムアウト値読み込み
         Me.mDV.Item(mDV.Find("PingTimeout")).Item("value") = mPingTimeout.ToString()
     End Sub
 

@@ -96,10 +96,10 @@ Public Class FmOnOff
             Dim portNo As Integer = Port
             Dim server As IPAddress = IPAddress.Parse(IP)
             Dim ipEndPoint As New IPEndPoint(server, portNo)
-            Dim udpClient As New UdpClient()
+            Using udpClient As New UdpClient()
 
-            udpClient.Send(messageToSend, messageToSend.Length, ipEndPoint)
-            udpClient.Close()
+                udpClient.Send(messageToSend, messageToSend.Length, ipEndPoint)
+            End Using
             Return "WOL OK : " & OutMsg
         Catch ex As Exception
             Return "WOL エラー : " & OutMsg
@@ -249,10 +249,10 @@ Public Class FmOnOff
                     Else
                         Console.WriteLine(ShutDown(WS))
                     End If
-
-                    Me.Close()
-                    Exit Sub
                 End If
+
+                Me.Close()
+                Exit Sub
             ' Three arguments, or more than five, close the form without doing anything.
             Case Else
 

@@ -349,6 +349,31 @@ Public Class WindowTests
             Assert.Equal(Column(Table, "colSDopt"), Column(Table, "OptComboBox"))
             Assert.Equal(3, Table.Ds2.Dt2.Select().Length)
         End Using
+
+        ' Sorted, the grid's rows are not in Dt2's order: inserts go above the chosen row in Dt2, and
+        ' pastes fill their own rows.
+        WriteGrid()
+        Using Window As FmOnOff = OpenWindow()
+            Click(Window.BtDGV)
+            Dim Table As FmGrid2 = Grid(Window)
+            Table.DGV1.Sort(Table.DGV1.Columns("colTx"), System.ComponentModel.ListSortDirection.Descending)
+            Table.DGV1.CurrentCell = Table.DGV1(0, 0)
+            Click(Table.add)
+            Assert.Equal({"memo1", "", "memo2"}, Table.Ds2.Dt2.Select().Select(Function(Row) Row("Tx").ToString))
+            Table.DGV1.CurrentCell = Table.DGV1(0, 1)
+            Click(Table.copy)
+            Table.DGV1.CurrentCell = Table.DGV1(0, 0)
+            Table.DGV1.BeginEdit(True)
+            Click(Table.Upaste)
+            Assert.Equal({"memo2", "memo1", "memo1", ""}, Column(Table, "colTx"))
+            Assert.Equal({"LogOff", "Reboot", "Reboot", ""}, Column(Table, "colSDopt"))
+            Table.DGV1.CurrentCell = Table.DGV1(0, 0)
+            Click(Table.copy)
+            Table.DGV1.CurrentCell = Table.DGV1(0, 3)
+            Click(Table.paste)
+            Assert.Equal({"LogOff", "LogOff", "Reboot", "Reboot"}, Column(Table, "colSDopt"))
+            Assert.Equal(Column(Table, "colSDopt"), Column(Table, "OptComboBox"))
+        End Using
     End Sub
 
     <Fact>

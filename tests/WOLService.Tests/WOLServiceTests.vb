@@ -102,6 +102,11 @@ Public Class WOLServiceTests
         Service.StartOnFreePort()
         File.WriteAllText(Path.Combine(Service.Root, "page.html"), "<p>page</p>")
         Assert.Equal("<p>page</p>", GetText("/page.html"))
+        ' A request that fails, here on a locked file, ends only itself.
+        Using Lock As New FileStream(Path.Combine(Service.Root, "page.html"), FileMode.Open, FileAccess.Read, FileShare.None)
+            GetText("/page.html")
+        End Using
+        Assert.Equal("<p>page</p>", GetText("/page.html"))
 
         File.WriteAllText(Path.Combine(Service.Root, "..", "outside.txt"), "secret")
         Using Client As New TcpClient("127.0.0.1", Service.Port), Stream As NetworkStream = Client.GetStream()
