@@ -36,15 +36,15 @@ Public Class WOLService
         mLogDir = mRoot + "Log"
         mIniFile = mRoot + "Ini.xml"
 
-        Dim class1 As New clXML
+        Dim Ini As New clXML
         If File.Exists(mIniFile) Then
-            Dim mem As clXML.Member = class1.LoadXML(mIniFile)
+            Dim mem As clXML.Member = Ini.LoadXML(mIniFile)
             mPort = mem.Mport
             mLogDir = mem.Mlog
-            Dim Flg As Boolean = SaveLogMonth("Load Ini.xml Port:" & mPort & " LogPath:" & mLogDir, mLogDir)
+            SaveLogMonth("Load Ini.xml Port:" & mPort & " LogPath:" & mLogDir, mLogDir)
         Else
-            class1.SaveXML(mIniFile, New clXML.Member(mPort, mLogDir))
-            Dim Flg As Boolean = SaveLogMonth("Save Ini.xml Port:" & mPort & " LogPath:" & mLogDir, mLogDir)
+            Ini.SaveXML(mIniFile, New clXML.Member(mPort, mLogDir))
+            SaveLogMonth("Save Ini.xml Port:" & mPort & " LogPath:" & mLogDir, mLogDir)
         End If
 
         If mPort = "" Then
@@ -68,10 +68,10 @@ Public Class WOLService
                                 ListenerLoop()
                             End Sub))
                 mThread.Start()
-                Dim Flg As Boolean = SaveLogMonth("Start Port:" & mPort, mLogDir)
+                SaveLogMonth("Start Port:" & mPort, mLogDir)
             End If
         Catch ex As Exception
-            Dim Flg As Boolean = SaveLogMonth("Err " & ex.Message, mLogDir)
+            SaveLogMonth("Err " & ex.Message, mLogDir)
             OnStop()
             ' Thrown on, so that a service that can't listen fails to start instead of running idle.
             Throw
@@ -88,7 +88,7 @@ Public Class WOLService
             mListener.Close()
             mListener = Nothing
         End If
-        Dim Flg As Boolean = SaveLogMonth("Stop", mLogDir)
+        SaveLogMonth("Stop", mLogDir)
     End Sub
 
 
@@ -96,23 +96,23 @@ Public Class WOLService
 
         Try
             Do While (mLoop)
-                Dim ListenerConetext As System.Net.HttpListenerContext = mListener.GetContext()
-                Dim Request As System.Net.HttpListenerRequest = ListenerConetext.Request
+                Dim ListenerContext As System.Net.HttpListenerContext = mListener.GetContext()
+                Dim Request As System.Net.HttpListenerRequest = ListenerContext.Request
 
                 'Response部分
                 ' A request that fails (a locked file, a client gone during the write) ends only itself.
                 Try
-                    Using Response As System.Net.HttpListenerResponse = ListenerConetext.Response
+                    Using Response As System.Net.HttpListenerResponse = ListenerContext.Response
                         Dim ResponseString As String
                         Dim RequestString As String = Replace(Request.RawUrl, "%20", " ")
-                        Dim mFilePath As String = mRoot & Request.RawUrl.Replace("/", "\")
+                        Dim FilePath As String = mRoot & Request.RawUrl.Replace("/", "\")
 
                         Dim ResponseBuffer As Byte()
-                        If IsInRoot(mFilePath) AndAlso File.Exists(mFilePath) Then
+                        If IsInRoot(FilePath) AndAlso File.Exists(FilePath) Then
                             If Len(RequestString) > 5 AndAlso Left(UCase(RequestString), 5) = "/LIST" Then
-                                ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(WOLrequests(mFilePath))
+                                ResponseBuffer = System.Text.Encoding.UTF8.GetBytes(WOLrequests(FilePath))
                             Else
-                                ResponseBuffer = IO.File.ReadAllBytes(mFilePath)
+                                ResponseBuffer = IO.File.ReadAllBytes(FilePath)
                             End If
                         Else
                             If Len(RequestString) > 4 AndAlso Left(UCase(RequestString), 4) = "/ON " Then
@@ -184,8 +184,8 @@ Public Class WOLService
     End Function
 
     Private Function WOLrequests(FilePath As String) As String
-        Dim Index As String
-        Dim Index2 As String
+        Dim Index As Integer
+        Dim PrevIndex As Integer
         Dim Text As String = IO.File.ReadAllText(FilePath)
         Text = UCase(Text)
         Dim TextLen As Integer = Len(Text)
@@ -194,12 +194,12 @@ Public Class WOLService
 
         Dim cls1 As New ClString
         Index = 1
-        Index2 = 0
+        PrevIndex = 0
         Do While Index < TextLen
-            Index2 = Index
+            PrevIndex = Index
             Dim OneLine As String = cls1.GetIntString(Index, Text, "ON", vbCrLf, ClString.instrOption.Text)
             OneLine &= " "
-            If Index2 = Index Then
+            If PrevIndex = Index Then
                 Exit Do
             End If
             Dim strWOLset As WOLset = SepComm(OneLine)
@@ -251,18 +251,17 @@ Public Class WOLService
                     Index += 1
                 Next
             Next
-            Dim sPort As Integer = Port
             Dim sIPa As System.Net.IPAddress = System.Net.IPAddress.Parse(BC)
 
             'UdpClientを作成する
-            Dim sIPEndP As New System.Net.IPEndPoint(sIPa, sPort)
+            Dim sIPEndP As New System.Net.IPEndPoint(sIPa, Port)
             Using sU As New UdpClient()
                 sU.Send(buf, buf.Length, sIPEndP)
             End Using
-            Dim Flg As Boolean = SaveLogMonth("On Ok" & strLogOk, mLogDir)
+            SaveLogMonth("On Ok" & strLogOk, mLogDir)
             Return True
         Catch ex As Exception
-            Dim Flg As Boolean = SaveLogMonth("On Er" & strLogOk, mLogDir)
+            SaveLogMonth("On Er" & strLogOk, mLogDir)
             Return False
         End Try
     End Function
