@@ -336,7 +336,7 @@ Public Class FmGrid2
             Row.DataBoundItem.Delete()
         Next
     End Sub
-    Private Sub OnToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPOn.Click
+    Private Sub RPOn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPOn.Click
         Dim i As Int32
         Dim Row As DataGridViewRow
 
@@ -353,7 +353,7 @@ Public Class FmGrid2
 
         RaiseEvent evRPOn(x)
     End Sub
-    Private Sub OffToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPOff.Click
+    Private Sub RPOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPOff.Click
         Dim i As Int32
         Dim Row As DataGridViewRow
 

@@ -153,7 +153,7 @@ Public Class FmIniSet
     End Sub
 
     'Pingタイムアウト
-    Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbPingTimeout.TextChanged
+    Private Sub TbPingTimeout_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TbPingTimeout.TextChanged
         ' Val reads the leading number and gives 0 for text with none, e.g. "1500ms" -> 1500,
         ' "abc" -> 0. A number beyond the Integer range is held at the range's end, which CInt takes.
         mPingTimeout = CInt(Math.Max(Math.Min(Val(TbPingTimeout.Text), Integer.MaxValue), Integer.MinValue)) 'タイムアウト値読み込み

@@ -142,7 +142,7 @@ Public Class FmOnOff
 
     End Function
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FmOnOff_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '二重起動を防ぐ
         Dim ps As Process
@@ -403,7 +403,7 @@ Public Class FmOnOff
 
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbPW.CheckedChanged
+    Private Sub CbPW_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CbPW.CheckedChanged
         If CbPW.Checked Then
             TbPw.PasswordChar = "*"c
         Else

@@ -47,7 +47,7 @@ Public Class WindowTests
     End Sub
 
     ''' <summary>
-    ''' The main window as a start without arguments makes it: Form1_Load gives each option button
+    ''' The main window as a start without arguments makes it: FmOnOff_Load gives each option button
     ''' its option as Tag, then LoadIni reads Ini.xml. (Under the test host Load sees the host's
     ''' arguments and closes.)
     ''' </summary>
