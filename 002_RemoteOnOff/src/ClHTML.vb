@@ -14,11 +14,11 @@ Public Class Clhtml
         Return mWebReader(url, user, pass, "")
 
     End Function
-    Public Shared Function URLread(url As String, user As String, pass As String, domein As String) As String
-        Return mWebReader(url, user, pass, domein)
+    Public Shared Function URLread(url As String, user As String, pass As String, domain As String) As String
+        Return mWebReader(url, user, pass, domain)
     End Function
 
-    Private Shared Function mWebReader(ByVal url As String, user As String, pass As String, domein As String) As String
+    Private Shared Function mWebReader(ByVal url As String, user As String, pass As String, domain As String) As String
         Dim myStreamReader As StreamReader
         Dim myWebResponse As WebResponse
         Dim myWebRequest As WebRequest
@@ -29,8 +29,8 @@ Public Class Clhtml
 
             ' Credentials are sent only when both user and password are non-empty. The domain is
             ' added only when it is given too. Otherwise the request goes out with no credentials.
-            If Not user = "" And Not pass = "" And Not domein = "" Then
-                myWebRequest.Credentials = New NetworkCredential(user, pass, domein)
+            If Not user = "" And Not pass = "" And Not domain = "" Then
+                myWebRequest.Credentials = New NetworkCredential(user, pass, domain)
             ElseIf Not user = "" And Not pass = "" Then
                 myWebRequest.Credentials = New NetworkCredential(user, pass)
             End If

@@ -45,7 +45,7 @@ Partial Class FmGrid2
         Me.CMSRow = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.Cut = New System.Windows.Forms.ToolStripMenuItem()
         Me.copy = New System.Windows.Forms.ToolStripMenuItem()
-        Me.deleate = New System.Windows.Forms.ToolStripMenuItem()
+        Me.delete = New System.Windows.Forms.ToolStripMenuItem()
         Me.paste = New System.Windows.Forms.ToolStripMenuItem()
         Me.Upaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.Lpaste = New System.Windows.Forms.ToolStripMenuItem()
@@ -202,7 +202,7 @@ Partial Class FmGrid2
         '
         'CMSRow
         '
-        Me.CMSRow.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Cut, Me.copy, Me.deleate, Me.paste, Me.Upaste, Me.Lpaste, Me.add, Me.RPOn, Me.RPOff})
+        Me.CMSRow.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Cut, Me.copy, Me.delete, Me.paste, Me.Upaste, Me.Lpaste, Me.add, Me.RPOn, Me.RPOff})
         Me.CMSRow.Name = "CMSRow"
         Me.CMSRow.Size = New System.Drawing.Size(120, 202)
         '
@@ -218,11 +218,11 @@ Partial Class FmGrid2
         Me.copy.Size = New System.Drawing.Size(119, 22)
         Me.copy.Text = "コピー"
         '
-        'deleate
+        'delete
         '
-        Me.deleate.Name = "deleate"
-        Me.deleate.Size = New System.Drawing.Size(119, 22)
-        Me.deleate.Text = "削除"
+        Me.delete.Name = "delete"
+        Me.delete.Size = New System.Drawing.Size(119, 22)
+        Me.delete.Text = "削除"
         '
         'paste
         '
@@ -326,7 +326,7 @@ Partial Class FmGrid2
     Friend WithEvents paste As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Upaste As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Lpaste As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents deleate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents delete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents add As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CbCurrentCell As System.Windows.Forms.CheckBox
     Friend WithEvents RPOn As System.Windows.Forms.ToolStripMenuItem

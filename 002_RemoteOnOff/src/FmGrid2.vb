@@ -308,7 +308,7 @@ Public Class FmGrid2
         Clipboard.Clear()
         DGV1_Sorted(sender, e)
     End Sub
-    Private Sub delate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles deleate.Click
+    Private Sub delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles delete.Click
         RemoveSelectedRows()
     End Sub
     Private Sub add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles add.Click
@@ -376,7 +376,7 @@ Public Class FmGrid2
             paste.Enabled = True
             Lpaste.Enabled = True
             Upaste.Enabled = True
-            deleate.Enabled = True
+            delete.Enabled = True
             add.Enabled = True
             RPOn.Enabled = True
             RPOff.Enabled = True
@@ -386,7 +386,7 @@ Public Class FmGrid2
             paste.Enabled = False
             Lpaste.Enabled = False
             Upaste.Enabled = False
-            deleate.Enabled = False
+            delete.Enabled = False
             add.Enabled = False
             RPOn.Enabled = False
             RPOff.Enabled = False
@@ -402,7 +402,7 @@ Public Class FmGrid2
         ' On the placeholder row nothing can be removed, inserted below or switched.
         If e.RowIndex = DGV1.RowCount - 1 Then
             Cut.Enabled = False
-            deleate.Enabled = False
+            delete.Enabled = False
             Lpaste.Enabled = False
             RPOn.Enabled = False
             RPOff.Enabled = False

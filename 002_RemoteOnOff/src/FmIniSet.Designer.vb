@@ -29,7 +29,7 @@ Partial Class FmIniSet
         Me.TbWOLip = New System.Windows.Forms.TextBox()
         Me.TbWOLport = New System.Windows.Forms.TextBox()
         Me.GbDown = New System.Windows.Forms.GroupBox()
-        Me.CbPingBeforShutdown = New System.Windows.Forms.CheckBox()
+        Me.CbPingBeforeShutdown = New System.Windows.Forms.CheckBox()
         Me.RbFPowerOff = New System.Windows.Forms.RadioButton()
         Me.RbFReboot = New System.Windows.Forms.RadioButton()
         Me.RbFShutDown = New System.Windows.Forms.RadioButton()
@@ -101,7 +101,7 @@ Partial Class FmIniSet
         '
         'GbDown
         '
-        Me.GbDown.Controls.Add(Me.CbPingBeforShutdown)
+        Me.GbDown.Controls.Add(Me.CbPingBeforeShutdown)
         Me.GbDown.Controls.Add(Me.RbFPowerOff)
         Me.GbDown.Controls.Add(Me.RbFReboot)
         Me.GbDown.Controls.Add(Me.RbFShutDown)
@@ -117,15 +117,15 @@ Partial Class FmIniSet
         Me.GbDown.TabStop = false
         Me.GbDown.Text = "Shut Down Option"
         '
-        'CbPingBeforShutdown
+        'CbPingBeforeShutdown
         '
-        Me.CbPingBeforShutdown.AutoSize = true
-        Me.CbPingBeforShutdown.Location = New System.Drawing.Point(123, 18)
-        Me.CbPingBeforShutdown.Name = "CbPingBeforShutdown"
-        Me.CbPingBeforShutdown.Size = New System.Drawing.Size(137, 16)
-        Me.CbPingBeforShutdown.TabIndex = 8
-        Me.CbPingBeforShutdown.Text = "Ping Before Shutdown"
-        Me.CbPingBeforShutdown.UseVisualStyleBackColor = true
+        Me.CbPingBeforeShutdown.AutoSize = true
+        Me.CbPingBeforeShutdown.Location = New System.Drawing.Point(123, 18)
+        Me.CbPingBeforeShutdown.Name = "CbPingBeforeShutdown"
+        Me.CbPingBeforeShutdown.Size = New System.Drawing.Size(137, 16)
+        Me.CbPingBeforeShutdown.TabIndex = 8
+        Me.CbPingBeforeShutdown.Text = "Ping Before Shutdown"
+        Me.CbPingBeforeShutdown.UseVisualStyleBackColor = true
         '
         'RbFPowerOff
         '
@@ -353,5 +353,5 @@ End Sub
     Friend WithEvents GbPing As System.Windows.Forms.GroupBox
     Friend WithEvents TbPingTimeout As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents CbPingBeforShutdown As System.Windows.Forms.CheckBox
+    Friend WithEvents CbPingBeforeShutdown As System.Windows.Forms.CheckBox
 End Class

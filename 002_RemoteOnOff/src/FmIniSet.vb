@@ -68,9 +68,9 @@ Public Class FmIniSet
         ' Only the exact string "False" unchecks, so a new or empty key means ping before
         ' shutdown. WOLservice is the reverse: only "True" checks.
         If GetValue("PingBeforeShutdown") = "False" Then
-            CbPingBeforShutdown.Checked = False
+            CbPingBeforeShutdown.Checked = False
         Else
-            CbPingBeforShutdown.Checked = True
+            CbPingBeforeShutdown.Checked = True
         End If
 
         Select Case GetValue("ShutDownOption")
@@ -124,8 +124,8 @@ Public Class FmIniSet
     End Sub
 
     'シャットダウン前にPingするにチェックイベントハンドラ
-    Private Sub CbPingBeforeShutdown_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CbPingBeforShutdown.CheckedChanged
-        If CbPingBeforShutdown.Checked Then                     'チェックあり
+    Private Sub CbPingBeforeShutdown_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CbPingBeforeShutdown.CheckedChanged
+        If CbPingBeforeShutdown.Checked Then                    'チェックあり
             mPingBeforeShutdown = True
         Else
             mPingBeforeShutdown = False                         'チェックなし

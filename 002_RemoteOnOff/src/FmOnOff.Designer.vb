@@ -46,7 +46,7 @@ Partial Class FmOnOff
         Me.RbReboot = New System.Windows.Forms.RadioButton()
         Me.RbShutDown = New System.Windows.Forms.RadioButton()
         Me.RbLogOff = New System.Windows.Forms.RadioButton()
-        Me.BtConect = New System.Windows.Forms.Button()
+        Me.BtConnect = New System.Windows.Forms.Button()
         Me.CbPW = New System.Windows.Forms.CheckBox()
         Me.GbWOL = New System.Windows.Forms.GroupBox()
         Me.CbService = New System.Windows.Forms.CheckBox()
@@ -211,7 +211,7 @@ Partial Class FmOnOff
         Me.GbShutDown.Controls.Add(Me.RbReboot)
         Me.GbShutDown.Controls.Add(Me.RbShutDown)
         Me.GbShutDown.Controls.Add(Me.RbLogOff)
-        Me.GbShutDown.Controls.Add(Me.BtConect)
+        Me.GbShutDown.Controls.Add(Me.BtConnect)
         Me.GbShutDown.Controls.Add(Me.CbPW)
         Me.GbShutDown.Controls.Add(Me.TbPw)
         Me.GbShutDown.Controls.Add(Me.TbWs)
@@ -325,15 +325,15 @@ Partial Class FmOnOff
         Me.RbLogOff.Text = "LogOff"
         Me.RbLogOff.UseVisualStyleBackColor = True
         '
-        'BtConect
+        'BtConnect
         '
-        Me.BtConect.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
-        Me.BtConect.Location = New System.Drawing.Point(36, 305)
-        Me.BtConect.Name = "BtConect"
-        Me.BtConect.Size = New System.Drawing.Size(75, 23)
-        Me.BtConect.TabIndex = 3
-        Me.BtConect.Text = "接続テスト"
-        Me.BtConect.UseVisualStyleBackColor = True
+        Me.BtConnect.Font = New System.Drawing.Font("MS UI Gothic", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.BtConnect.Location = New System.Drawing.Point(36, 305)
+        Me.BtConnect.Name = "BtConnect"
+        Me.BtConnect.Size = New System.Drawing.Size(75, 23)
+        Me.BtConnect.TabIndex = 3
+        Me.BtConnect.Text = "接続テスト"
+        Me.BtConnect.UseVisualStyleBackColor = True
         '
         'CbPW
         '
@@ -539,7 +539,7 @@ Partial Class FmOnOff
     Friend WithEvents RbReboot As System.Windows.Forms.RadioButton
     Friend WithEvents RbShutDown As System.Windows.Forms.RadioButton
     Friend WithEvents RbLogOff As System.Windows.Forms.RadioButton
-    Friend WithEvents BtConect As System.Windows.Forms.Button
+    Friend WithEvents BtConnect As System.Windows.Forms.Button
     Friend WithEvents RbFPowerOff As System.Windows.Forms.RadioButton
     Friend WithEvents RbFReboot As System.Windows.Forms.RadioButton
     Friend WithEvents LbPort As System.Windows.Forms.Label

@@ -15,7 +15,7 @@ Public Class FmOnOff
     Private mPingTimeout As Integer
 
     Private mWOLServiceUrl As String = ""
-    Private mComandTest As Boolean = False
+    Private mCommandTest As Boolean = False
     Private mShutDownOption As ClShutdown.ShutDownOption
 
     ''' <summary>
@@ -70,7 +70,7 @@ Public Class FmOnOff
 
         OutMsg = "MAC=" & tmpMAC & vbCrLf & "   IP=" & IP & " Port=" & Port.ToString
         ' In test mode the function returns before any packet is built or sent.
-        If mComandTest Then Return "WOL コマンドテスト : " & OutMsg
+        If mCommandTest Then Return "WOL コマンドテスト : " & OutMsg
 
 
         Try
@@ -122,7 +122,7 @@ Public Class FmOnOff
 
         ' The password is shown only as "****" when present, in test mode as well as in real
         ' results.
-        If mComandTest Then Return "ShutDown コマンドテスト Option=" & strTarget.SDopt.ToString & " " & vbCrLf & "   WS=" & strTarget.PcName & " User=" & strTarget.User & " PW=" & If(String.IsNullOrEmpty(strTarget.Pw), "", "****")
+        If mCommandTest Then Return "ShutDown コマンドテスト Option=" & strTarget.SDopt.ToString & " " & vbCrLf & "   WS=" & strTarget.PcName & " User=" & strTarget.User & " PW=" & If(String.IsNullOrEmpty(strTarget.Pw), "", "****")
 
         Dim OutMsg As String = ""
 
@@ -359,7 +359,7 @@ Public Class FmOnOff
         TbRes.Text &= Wol(wsW) & vbCrLf
     End Sub
 
-    Private Sub BtConect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtConect.Click
+    Private Sub BtConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtConnect.Click
 
         Dim ws As New WS
         ws.User = TbUser.Text

@@ -208,7 +208,7 @@ Public Class WindowTests
             Window.TbWs.Text = "\\127.0.0.1"
             Window.TbUser.Text = "user"
             Window.TbPw.Text = "pw"
-            Assert.Equal("", ConsoleOf(Sub() Click(Window.BtConect)))
+            Assert.Equal("", ConsoleOf(Sub() Click(Window.BtConnect)))
             Assert.Equal("ShutDown Option=Test 接続 OK" & vbCrLf & "   WS=\\127.0.0.1 User=user PW=****" & vbCrLf, Window.TbRes.Text)
             Window.RbReboot.Checked = True
             Assert.Equal("WMI stand-in: Win32Shutdown 127.0.0.1 Flags=2" & Environment.NewLine, ConsoleOf(Sub() Click(Window.BtOff)))
@@ -217,7 +217,7 @@ Public Class WindowTests
             Assert.Equal("", ConsoleOf(Sub() Click(Window.BtOff)))
             Assert.EndsWith("ShutDown Option=Reboot Ping no-such-pc.invalid失敗、ShutDown中止" & vbCrLf & "   WS=\\no-such-pc.invalid User=user PW=****" & vbCrLf, Window.TbRes.Text)
             Window.TbWs.Text = ""
-            Assert.Equal("", ConsoleOf(Sub() Click(Window.BtConect)))
+            Assert.Equal("", ConsoleOf(Sub() Click(Window.BtConnect)))
             Assert.EndsWith("ShutDown Option=Test Ping 失敗、ShutDown中止" & vbCrLf & "   WS= User=user PW=****" & vbCrLf, Window.TbRes.Text)
         End Using
         WriteIni("PingBeforeShutdown", "False")
@@ -274,7 +274,7 @@ Public Class WindowTests
                      Dialog.TbWOLip.Text = "127.0.0.1"
                      Dialog.TbWOLServiceUrl.Text = "http://127.0.0.1:8080/"
                      Dialog.CbWOLService.Checked = True
-                     Dialog.CbPingBeforShutdown.Checked = False
+                     Dialog.CbPingBeforeShutdown.Checked = False
                      Dialog.RbPowerOff.Checked = True
                      Dialog.Close()
                  End Sub)
@@ -340,7 +340,7 @@ Public Class WindowTests
             Assert.Equal({"memo2", "memo1", "memo1"}, Column(Table, "colTx"))
 
             Table.DGV1.CurrentCell = Table.DGV1(0, 0)
-            Click(Table.deleate)
+            Click(Table.delete)
             Assert.Equal({"memo1", "memo1"}, Column(Table, "colTx"))
             Table.DGV1.CurrentCell = Table.DGV1(0, 1)
             Table.DGV1.BeginEdit(True)
