@@ -37,8 +37,8 @@ Public Class ClShutdown
                 ' the Win32Shutdown flags. Forced variants add 4, e.g. Shutdown 1 + 4 = 5.
                 inPar("Flags") = Opt
                 inPar("Reserved") = 0 ' Reserved and irrelevant
-                ' outPar is not inspected, so "OK" means only that no exception was thrown.
-                Dim outPar = outPutObject.InvokeMethod("Win32Shutdown", inPar, Nothing)
+                ' The result is not inspected, so "OK" means only that no exception was thrown.
+                outPutObject.InvokeMethod("Win32Shutdown", inPar, Nothing)
                 outPutObject.Dispose()
                 ' ShutDown With options :
                 '0 = Logoff

@@ -143,7 +143,7 @@ Public Class FmGrid2
                 ' A 2-pixel black frame is drawn 1 pixel inside the current cell's bounds, after
                 ' the cell itself has been painted above.
                 Using FramePen As New Pen(Color.Black, 2)
-                    e.Graphics.DrawRectangle(FramePen, CInt(e.CellBounds.X + 1), CInt(e.CellBounds.Y + 1), CInt(e.CellBounds.Width - 3), CInt(e.CellBounds.Height - 3))
+                    e.Graphics.DrawRectangle(FramePen, e.CellBounds.X + 1, e.CellBounds.Y + 1, e.CellBounds.Width - 3, e.CellBounds.Height - 3)
                 End Using
             End If
         End If
@@ -291,20 +291,20 @@ Public Class FmGrid2
         GetClipboard()
     End Sub
     Private Sub paste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles paste.Click
-        Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.paste)
+        PasteClipboard(mEnumPasteMode.paste)
         ' Clearing after a paste means the same text cannot be pasted twice.
         Clipboard.Clear()
         ' A sort set aside during the paste leaves the combos blank, so they are set again.
         DGV1_Sorted(sender, e)
     End Sub
     Private Sub Lpaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Lpaste.Click
-        Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.Lpaste)
+        PasteClipboard(mEnumPasteMode.Lpaste)
         Clipboard.Clear()
         ' The combo column does not move with inserted rows either, so it is set again as after a sort.
         DGV1_Sorted(sender, e)
     End Sub
     Private Sub Upaste_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Upaste.Click
-        Dim r As mEnumPasteResult = PasteClipboard(mEnumPasteMode.Upaste)
+        PasteClipboard(mEnumPasteMode.Upaste)
         Clipboard.Clear()
         DGV1_Sorted(sender, e)
     End Sub

@@ -109,7 +109,7 @@ Public Class FmIniSet
 
     'ラジオボタン変更時イベントハンドラ
     Private Sub RbCheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RbLogOff.CheckedChanged, RbShutDown.CheckedChanged, RbReboot.CheckedChanged, RbPowerOff.CheckedChanged, RbFLogOff.CheckedChanged, RbFShutDown.CheckedChanged, RbFReboot.CheckedChanged, RbFPowerOff.CheckedChanged
-        mShutDownOption = CType(sender.tag, Integer)            'Tagプロパティオプション列挙体読み込み
+        mShutDownOption = sender.tag                            'Tagプロパティオプション列挙体読み込み
         mDV.Item(mDV.Find("ShutDownOption")).Item("value") = mShutDownOption.ToString()
     End Sub
 

@@ -93,9 +93,8 @@ Public Class FmOnOff
                     pos += 1
                 Next
             Next
-            Dim portNo As Integer = Port
-            Dim server As IPAddress = IPAddress.Parse(IP)
-            Dim ipEndPoint As New IPEndPoint(server, portNo)
+            Dim Address As IPAddress = IPAddress.Parse(IP)
+            Dim ipEndPoint As New IPEndPoint(Address, Port)
             Using udpClient As New UdpClient()
 
                 udpClient.Send(messageToSend, messageToSend.Length, ipEndPoint)
@@ -491,7 +490,7 @@ Public Class FmOnOff
         If Not mFlFmGrid Then BtDGV.PerformClick()
 
         ' This index is taken before the row is added.
-        Dim cnt1 As Integer = mFmGrid.DGV1.Rows.Count - 1
+        Dim RowIndex As Integer = mFmGrid.DGV1.Rows.Count - 1
 
         Dim Dt2Row As Ds2.Dt2Row = mFmGrid.Ds2.Dt2.NewDt2Row
         With Dt2Row
@@ -512,14 +511,14 @@ Public Class FmOnOff
         ' Under Mono a grid that has its new-row line while its first row is bound adds blank rows, as
         ' FmGrid2_Load notes, so the line is turned on again once the row is in. Row 1 is then the
         ' new-row line, which can't be removed, where the Windows grid has an extra row.
-        If cnt1 = 0 Then mFmGrid.DGV1.AllowUserToAddRows = False
+        If RowIndex = 0 Then mFmGrid.DGV1.AllowUserToAddRows = False
         mFmGrid.Ds2.Dt2.Rows.Add(Dt2Row)
         mFmGrid.DGV1.AllowUserToAddRows = True
-        mFmGrid.SetOptionComboBox(cnt1)
+        mFmGrid.SetOptionComboBox(RowIndex)
 
-        mFmGrid.DGV1.CurrentCell = mFmGrid.DGV1.Rows(cnt1).Cells(0)
+        mFmGrid.DGV1.CurrentCell = mFmGrid.DGV1.Rows(RowIndex).Cells(0)
 
-        If cnt1 = 0 AndAlso Not mFmGrid.DGV1.Rows(1).IsNewRow Then mFmGrid.DGV1.Rows.RemoveAt(1)
+        If RowIndex = 0 AndAlso Not mFmGrid.DGV1.Rows(1).IsNewRow Then mFmGrid.DGV1.Rows.RemoveAt(1)
 
     End Sub
 
