@@ -49,7 +49,7 @@ Partial Class FmGrid2
         Me.paste = New System.Windows.Forms.ToolStripMenuItem()
         Me.Upaste = New System.Windows.Forms.ToolStripMenuItem()
         Me.Lpaste = New System.Windows.Forms.ToolStripMenuItem()
-        Me.add = New System.Windows.Forms.ToolStripMenuItem()
+        Me.addRow = New System.Windows.Forms.ToolStripMenuItem()
         Me.RPOn = New System.Windows.Forms.ToolStripMenuItem()
         Me.RPOff = New System.Windows.Forms.ToolStripMenuItem()
         Me.GbEditMode = New System.Windows.Forms.GroupBox()
@@ -202,7 +202,7 @@ Partial Class FmGrid2
         '
         'CMSRow
         '
-        Me.CMSRow.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Cut, Me.copy, Me.delete, Me.paste, Me.Upaste, Me.Lpaste, Me.add, Me.RPOn, Me.RPOff})
+        Me.CMSRow.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.Cut, Me.copy, Me.delete, Me.paste, Me.Upaste, Me.Lpaste, Me.addRow, Me.RPOn, Me.RPOff})
         Me.CMSRow.Name = "CMSRow"
         Me.CMSRow.Size = New System.Drawing.Size(120, 202)
         '
@@ -242,11 +242,11 @@ Partial Class FmGrid2
         Me.Lpaste.Size = New System.Drawing.Size(119, 22)
         Me.Lpaste.Text = "下に挿入"
         '
-        'add
+        'addRow
         '
-        Me.add.Name = "add"
-        Me.add.Size = New System.Drawing.Size(119, 22)
-        Me.add.Text = "行挿入"
+        Me.addRow.Name = "addRow"
+        Me.addRow.Size = New System.Drawing.Size(119, 22)
+        Me.addRow.Text = "行挿入"
         '
         'RPOn
         '
@@ -327,7 +327,7 @@ Partial Class FmGrid2
     Friend WithEvents Upaste As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Lpaste As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents delete As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents add As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents addRow As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents CbCurrentCell As System.Windows.Forms.CheckBox
     Friend WithEvents RPOn As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents RPOff As System.Windows.Forms.ToolStripMenuItem

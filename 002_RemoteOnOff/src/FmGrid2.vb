@@ -311,7 +311,7 @@ Public Class FmGrid2
     Private Sub delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles delete.Click
         RemoveSelectedRows()
     End Sub
-    Private Sub add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles add.Click
+    Private Sub addRow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles addRow.Click
         Dim Row As DataRow = Ds2.Dt2.NewRow()
         Dim RowIndex As Integer = DGV1.CurrentCell.RowIndex
         ' In a sorted grid the row's index in Dt2 differs from its index in the grid.
@@ -377,7 +377,7 @@ Public Class FmGrid2
             Lpaste.Enabled = True
             Upaste.Enabled = True
             delete.Enabled = True
-            add.Enabled = True
+            addRow.Enabled = True
             RPOn.Enabled = True
             RPOff.Enabled = True
         Else
@@ -387,7 +387,7 @@ Public Class FmGrid2
             Lpaste.Enabled = False
             Upaste.Enabled = False
             delete.Enabled = False
-            add.Enabled = False
+            addRow.Enabled = False
             RPOn.Enabled = False
             RPOff.Enabled = False
         End If
@@ -443,7 +443,7 @@ Public Class FmGrid2
         mCtxT = ctx.TrimEnd(vbLf).Split(vbLf)      'クリップボード内容の分割
         ' Rows go into Dt2 at the grid's row index, which is Dt2's own only while the grid is not
         ' sorted, so a sort is set aside until the paste is done and the current row found in Dt2.
-        ' The current cell is cleared first, as in add_Click, so that an edit goes into its own row.
+        ' The current cell is cleared first, as in addRow_Click, so that an edit goes into its own row.
         Dim View As DataView = DirectCast(DirectCast(BindingContext(BindingSource1, "Dt2"), CurrencyManager).List, BindingSource).List
         Dim Sort As String = View.Sort
         If Sort <> "" Then
