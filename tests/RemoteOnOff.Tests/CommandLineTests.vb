@@ -2,7 +2,7 @@ Imports System.IO
 Imports Xunit
 
 ''' <summary>
-''' RemoteOnOff's command line (R1-R4), run as a user does: the built RemoteOnOff.exe under Mono on
+''' RemoteOnOff's command line, run as a user does: the built RemoteOnOff.exe under Mono on
 ''' the X display, printing its result.
 ''' </summary>
 Public Class CommandLineTests
@@ -18,7 +18,7 @@ Public Class CommandLineTests
     End Function
 
     <Fact>
-    Public Sub R2_OnSendsTheMagicPacketToThePortAndAddressGivenAndNothingForABadMac()
+    Public Sub OnSendsTheMagicPacketToThePortAndAddressGivenAndNothingForABadMac()
         Using Pc As New WakeListener
             Assert.Equal("WOL OK : MAC=001122334455" & vbCrLf & "   IP=127.0.0.1 Port=" & Pc.Port & vbLf, Run("on 001122334455 " & Pc.Port & " 127.0.0.1"))
             Pc.AssertMagicPacket()
@@ -28,7 +28,7 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
-    Public Sub R1_OnWithPort0OrTextUsesTheDefaultPort2304()
+    Public Sub OnWithPort0OrTextUsesTheDefaultPort2304()
         Using Pc As New WakeListener(2304)
             Assert.StartsWith("WOL OK : MAC=001122334455" & vbCrLf & "   IP=127.0.0.1 Port=2304", Run("on 001122334455 0 127.0.0.1"))
             Pc.AssertMagicPacket()
@@ -38,19 +38,19 @@ Public Class CommandLineTests
     End Sub
 
     <Fact>
-    Public Sub R3_OffPingsThenShutsDownForcedThroughWmi()
+    Public Sub OffPingsThenShutsDownForcedThroughWmi()
         Assert.Equal("WMI stand-in: Win32Shutdown 127.0.0.1 Flags=5" & vbLf & "ShutDown Option=ForcedShutDown OK" & vbCrLf & "   WS=\\127.0.0.1 User=user PW=****" & vbLf, Run("off '\\127.0.0.1' user pw"))
     End Sub
 
     <Fact>
-    Public Sub R3_OffStopsWhenThePcDoesNotAnswerThePing()
+    Public Sub OffStopsWhenThePcDoesNotAnswerThePing()
         Dim Output As String = Run("off '\\no-such-pc.invalid' user pw")
         Assert.StartsWith("ShutDown Option=ForcedShutDown Ping no-such-pc.invalid失敗、ShutDown中止", Output)
         Assert.DoesNotContain("WMI stand-in", Output)
     End Sub
 
     <Fact>
-    Public Sub R4_OffTakesTheNamedOptionAndRefusesAnUnknownOne()
+    Public Sub OffTakesTheNamedOptionAndRefusesAnUnknownOne()
         Dim Output As String = Run("off '\\127.0.0.1' user pw REBOOT")
         Assert.Contains("Win32Shutdown 127.0.0.1 Flags=2", Output)
         Assert.Contains("ShutDown Option=Reboot OK", Output)

@@ -5,7 +5,7 @@ Imports RemoteOnOff
 Imports Xunit
 
 ''' <summary>
-''' RemoteOnOff's windows (R5-R16), made in this process and driven through their own handlers, in
+''' RemoteOnOff's windows, made in this process and driven through their own handlers, in
 ''' a working folder of each test's own.
 ''' </summary>
 Public Class WindowTests
@@ -122,7 +122,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R5_StartShowsTheSettingsOfIniXmlOrTheDefaults()
+    Public Sub StartShowsTheSettingsOfIniXmlOrTheDefaults()
         Using Window As FmOnOff = OpenWindow()
             Assert.Equal({"Time out :100msec", "", "", "False", "True", "ForcedShutDown"}, ShownSettings(Window))
         End Using
@@ -133,7 +133,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R10_PasswordBoxHidesAndShowsThePasswordAndEnterChecksMacAndPort()
+    Public Sub PasswordBoxHidesAndShowsThePasswordAndEnterChecksMacAndPort()
         Using Window As FmOnOff = OpenWindow()
             Window.CbPW.Checked = True
             Assert.Equal("*"c, Window.TbPw.PasswordChar)
@@ -149,7 +149,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R6_PingShowsOkForThisMachineAndTimeOutForAnUnknownOrEmptyOne()
+    Public Sub PingShowsOkForThisMachineAndTimeOutForAnUnknownOrEmptyOne()
         Using Window As FmOnOff = OpenWindow()
             Window.TbIP.Text = "127.0.0.1"
             Click(Window.BtPing)
@@ -162,7 +162,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R7_OnWakesDirectlyOrThroughTheWolService()
+    Public Sub OnWakesDirectlyOrThroughTheWolService()
         Using Pc As New WakeListener, Window As FmOnOff = OpenWindow()
             Window.TbMac.Text = "001122334455"
             Window.TbPort.Text = Pc.Port.ToString
@@ -203,7 +203,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R8_R9_ConnectionTestAndOffReachWmiWithTheChosenOptionAfterAPing()
+    Public Sub ConnectionTestAndOffReachWmiWithTheChosenOptionAfterAPing()
         Using Window As FmOnOff = OpenWindow()
             Window.TbWs.Text = "\\127.0.0.1"
             Window.TbUser.Text = "user"
@@ -229,7 +229,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R11_AddPutsTheFieldsIntoTheGridAsACheckedRow()
+    Public Sub AddPutsTheFieldsIntoTheGridAsACheckedRow()
         Using Window As FmOnOff = OpenWindow()
             Click(Window.BtDGV)
             Window.TbWs.Text = "\\127.0.0.3"
@@ -263,7 +263,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R12_SettingsDialogShowsIniXmlAndWritesItsChangesOnClose()
+    Public Sub SettingsDialogShowsIniXmlAndWritesItsChangesOnClose()
         WriteIni("PingTimeout", "500", "WOLport", "9")
         Dim Shown As String = Nothing
         WhenOpen(Function(Open) TypeOf Open Is FmIniSet,
@@ -288,7 +288,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R13_GridLoadsGridDataChecksEditsAndSavesOnCloseWhenAsked()
+    Public Sub GridLoadsGridDataChecksEditsAndSavesOnCloseWhenAsked()
         WriteGrid()
         Using Window As FmOnOff = OpenWindow()
             Click(Window.BtDGV)
@@ -312,7 +312,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R14_RowMenuCutsCopiesPastesInsertsDeletesAndAddsRows()
+    Public Sub RowMenuCutsCopiesPastesInsertsDeletesAndAddsRows()
         WriteGrid()
         Using Window As FmOnOff = OpenWindow()
             Click(Window.BtDGV)
@@ -377,7 +377,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R15_EnteringARowFillsTheMainWindow()
+    Public Sub EnteringARowFillsTheMainWindow()
         WriteGrid()
         Using Window As FmOnOff = OpenWindow()
             Click(Window.BtDGV)
@@ -388,7 +388,7 @@ Public Class WindowTests
     End Sub
 
     <Fact>
-    Public Sub R16_RowMenuOnAndOffActOnTheSelectedRows()
+    Public Sub RowMenuOnAndOffActOnTheSelectedRows()
         Using Pc As New WakeListener
             WriteGrid(Pc.Port)
             Using Window As FmOnOff = OpenWindow()

@@ -4,7 +4,7 @@ Imports System.Net.Sockets
 Imports Xunit
 
 ''' <summary>
-''' One test a job of WOLService (W1-W6), through its own OnStart, listener loop and OnStop.
+''' One test a job of WOLService, through its own OnStart, listener loop and OnStop.
 ''' </summary>
 Public Class WOLServiceTests
     Implements IDisposable
@@ -45,7 +45,7 @@ Public Class WOLServiceTests
     End Sub
 
     <Fact>
-    Public Sub W1_StartWritesIniInItsFolderWhenMissingAndUsesThePortAndLogFolderSetThere()
+    Public Sub StartWritesIniInItsFolderWhenMissingAndUsesThePortAndLogFolderSetThere()
         Dim Folder As String = Path.Combine(Path.GetTempPath(), "WOLServiceW1" & Process.GetCurrentProcess().Id)
         Directory.CreateDirectory(Folder)
         File.Copy(Path.Combine(Service.Root, "WOLService.exe"), Path.Combine(Folder, "WOLService.exe"), True)
@@ -70,7 +70,7 @@ Public Class WOLServiceTests
     End Sub
 
     <Fact>
-    Public Sub W2_OnWakesOnePcAndAnswersErForAMissingOrBadMac()
+    Public Sub OnWakesOnePcAndAnswersErForAMissingOrBadMac()
         Service.StartOnFreePort()
         Using Pc As New WakeListener
             Assert.Equal("ok,001122334455," & Pc.Port & ",127.0.0.1" & vbCrLf, GetText("/On MAC=001122334455 Port=" & Pc.Port & " IP=127.0.0.1"))
@@ -83,7 +83,7 @@ Public Class WOLServiceTests
     End Sub
 
     <Fact>
-    Public Sub W3_ListWakesEachOnLineAndSaysWhenThereIsNone()
+    Public Sub ListWakesEachOnLineAndSaysWhenThereIsNone()
         Service.StartOnFreePort()
         Using Pc As New WakeListener
             File.WriteAllText(Path.Combine(Service.Root, "LISTtwo.txt"), "ON MAC=001122334455 PORT=" & Pc.Port & " IP=127.0.0.1" & vbCrLf & "ON MAC=XX1122334455 PORT=" & Pc.Port & " IP=127.0.0.1" & vbCrLf)
@@ -98,7 +98,7 @@ Public Class WOLServiceTests
     End Sub
 
     <Fact>
-    Public Sub W4_ServesTheFilesOfItsFolderOnly()
+    Public Sub ServesTheFilesOfItsFolderOnly()
         Service.StartOnFreePort()
         File.WriteAllText(Path.Combine(Service.Root, "page.html"), "<p>page</p>")
         Assert.Equal("<p>page</p>", GetText("/page.html"))
@@ -119,13 +119,13 @@ Public Class WOLServiceTests
     End Sub
 
     <Fact>
-    Public Sub W5_AnswersThatAnyOtherRequestCantBeHandled()
+    Public Sub AnswersThatAnyOtherRequestCantBeHandled()
         Service.StartOnFreePort()
         Assert.Equal("<meta charset=utf-8><html>リクエスト:/Off MAC=001122334455<br>は処理できません<br></html>", GetText("/Off MAC=001122334455"))
     End Sub
 
     <Fact>
-    Public Sub W6_StopLogsStopAndFreesThePort()
+    Public Sub StopLogsStopAndFreesThePort()
         Service.StartOnFreePort()
         Service.StopService()
         Assert.EndsWith("Stop" & vbCrLf, LogText())
