@@ -343,15 +343,15 @@ Public Class FmGrid2
         ' With no row selected no event is raised, so handlers never get an empty array.
         If DGV1.SelectedRows.Count = 0 Then Return
         '---選択行のindex取り出し
-        Dim x(DGV1.SelectedRows.Count - 1) As Int32
+        Dim RowIndexes(DGV1.SelectedRows.Count - 1) As Int32
         i = -1
         For Each Row In DGV1.SelectedRows
             i += 1
             ' Indexes follow the SelectedRows order, which is not sorted by row.
-            x(i) = Row.Index
+            RowIndexes(i) = Row.Index
         Next
 
-        RaiseEvent evRPOn(x)
+        RaiseEvent evRPOn(RowIndexes)
     End Sub
     Private Sub RPOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RPOff.Click
         Dim i As Int32
@@ -359,14 +359,14 @@ Public Class FmGrid2
 
         If DGV1.SelectedRows.Count = 0 Then Return
         '---選択行のindex取り出し
-        Dim x(DGV1.SelectedRows.Count - 1) As Int32
+        Dim RowIndexes(DGV1.SelectedRows.Count - 1) As Int32
         i = -1
         For Each Row In DGV1.SelectedRows
             i += 1
-            x(i) = Row.Index
+            RowIndexes(i) = Row.Index
         Next
 
-        RaiseEvent evRPOff(x)
+        RaiseEvent evRPOff(RowIndexes)
     End Sub
 
     Private Sub DGV1_RowContextMenuStripNeeded(sender As System.Object, e As System.Windows.Forms.DataGridViewRowContextMenuStripNeededEventArgs) Handles DGV1.RowContextMenuStripNeeded
@@ -428,8 +428,8 @@ Public Class FmGrid2
         Dim Rowx As DataGridViewRow  'データグリッドビュー行
         Dim RowIndex As Integer 'カレント行インデックス
         Dim RowTerm As String
-        Dim mCtxT() As String       'クリップボード内容分割
-        Dim mCtxC() As String       'クリップボード内容分割
+        Dim CtxLines() As String    'クリップボード内容分割
+        Dim CtxCells() As String    'クリップボード内容分割
         '----------------------------------------------------------------------
         If DGV1.CurrentCell Is Nothing Then Return mEnumPasteResult.ErrNothing
         RowIndex = DGV1.CurrentCell.RowIndex
@@ -440,7 +440,7 @@ Public Class FmGrid2
         ctx = ctx.Replace(vbCr, vbLf)
         ' CRLF and lone CR are first made LF. The trailing LF is trimmed so that copied text
         ' ending in a newline does not give an empty last line.
-        mCtxT = ctx.TrimEnd(vbLf).Split(vbLf)      'クリップボード内容の分割
+        CtxLines = ctx.TrimEnd(vbLf).Split(vbLf)   'クリップボード内容の分割
         ' Rows go into Dt2 at the grid's row index, which is Dt2's own only while the grid is not
         ' sorted, so a sort is set aside until the paste is done and the current row found in Dt2.
         ' The current cell is cleared first, as in addRow_Click, so that an edit goes into its own row.
@@ -452,15 +452,15 @@ Public Class FmGrid2
             View.Sort = ""
         End If
         Try
-            For Each RowTerm In mCtxT
-                mCtxC = RowTerm.Split(vbTab)
+            For Each RowTerm In CtxLines
+                CtxCells = RowTerm.Split(vbTab)
                 ' Each line must give one field fewer than the grid has columns: 9 of 10. A copied
                 ' row holds only the visible cells, and the hidden colSDopt is skipped, so the
                 ' ninth field is the combo text. It lands in Cells(8), which is colSDopt, and
                 ' CellValueChanged then copies it back into the combo. Under Mono a copied row holds
                 ' every cell, colSDopt too, so 10 fields fill the columns one to one. A bad line
                 ' returns here, and the lines before it stay pasted.
-                If mCtxC.Length <> (DGV1.ColumnCount - 1) AndAlso mCtxC.Length <> DGV1.ColumnCount Then Return mEnumPasteResult.ErrCantFill
+                If CtxCells.Length <> (DGV1.ColumnCount - 1) AndAlso CtxCells.Length <> DGV1.ColumnCount Then Return mEnumPasteResult.ErrCantFill
                 '----追加------------------------------------
                 Select Case PasteMode
                     Case mEnumPasteMode.paste
@@ -481,8 +481,8 @@ Public Class FmGrid2
 
                 '---代入処理--------------------------------------------------
                 Rowx = (DGV1.Rows(RowIndex))
-                For i = 0 To mCtxC.Count - 1
-                    Rowx.Cells(i).Value = mCtxC(i)
+                For i = 0 To CtxCells.Count - 1
+                    Rowx.Cells(i).Value = CtxCells(i)
                 Next
                 '-------------------------------------------------------------
                 If PasteMode = mEnumPasteMode.Upaste Or PasteMode = mEnumPasteMode.paste Then
